@@ -9,7 +9,7 @@ Module CultureHelper
     ''' </summary>
     Public Sub ChangeLanguage(_form As Form, strCulture As String)
         If _form IsNot Nothing Then
-            Dim resources As New ComponentModel.ComponentResourceManager(_form.GetType())
+            Dim resources As New System.ComponentModel.ComponentResourceManager(_form.GetType())
             For Each ctrl As Control In _form.Controls
                 resources.ApplyResources(ctrl, ctrl.Name, New CultureInfo(strCulture))
             Next

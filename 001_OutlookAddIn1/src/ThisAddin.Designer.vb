@@ -20,7 +20,11 @@ End Class
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
 Partial Friend NotInheritable Class Globals
 
+    Private Shared _ThisAddIn As ThisAddIn
+
     Private Shared _factory As Global.Microsoft.Office.Tools.Outlook.Factory
+
+    Private Shared _ThisRibbonCollection As ThisRibbonCollection
 
     Private Shared _ThisFormRegionCollection As ThisFormRegionCollection
 
@@ -70,6 +74,15 @@ Partial Friend NotInheritable Class Globals
             Return _ThisFormRegionCollection
         End Get
     End Property
+End Class
+
+<Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
+Partial Friend NotInheritable Class ThisRibbonCollection
+    Inherits Global.Microsoft.Office.Tools.Ribbon.RibbonCollectionBase
+
+    Friend Sub New(ByVal factory As Global.Microsoft.Office.Tools.Ribbon.RibbonFactory)
+        MyBase.New(factory)
+    End Sub
 End Class
 
 <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
