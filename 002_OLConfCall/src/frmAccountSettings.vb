@@ -286,7 +286,7 @@ Public Class frmAccountSettings
 
                     End If
 
-                    binding_source.DataSource = query
+                    binding_source.DataSource = query.ToList()
 
                     ' An empty zone gets no DataSource, so its Items stay empty and unbound.
                     ' DisableEmptyZoneListBoxes relies on that: items cannot be added to a bound
