@@ -5,8 +5,8 @@ Namespace setupNotificationWatcher
     ''' as the ribbon's settings button does, and a balloon tells when a newer version is out.
     ''' </summary>
     Public Class Notifier_starter_alt
-        Private Shared outlookApplication As Microsoft.Office.Interop.Outlook.Application
-        Private Shared notifier As System.Windows.Forms.NotifyIcon
+        Friend Shared outlookApplication As Microsoft.Office.Interop.Outlook.Application
+        Friend Shared notifier As System.Windows.Forms.NotifyIcon
 
         Public Shared Sub ConnectWithOutlook(ByVal application As Microsoft.Office.Interop.Outlook.Application)
             outlookApplication = application

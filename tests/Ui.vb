@@ -1,0 +1,124 @@
+Imports System.Reflection
+
+''' <summary>
+''' A dialog a test expects, by its title, and how the test answers it.
+''' </summary>
+Friend Class Dialog
+    Public Title As String
+    Public Answer As Action(Of Form)
+End Class
+
+''' <summary>
+''' Runs a test's body on a thread of its own, as the add-in runs on Outlook's, and answers the
+''' message boxes and modal dialogs it meets in the order given, from a timer on that thread.
+''' </summary>
+Friend Module Ui
+    Private pending As Queue(Of Dialog)
+    Private unexpected As List(Of String)
+    Private answered As HashSet(Of Form)
+
+    Public Function Reply(title As String, result As DialogResult) As Dialog
+        Return New Dialog With {.Title = title, .Answer = Sub(f) f.DialogResult = result}
+    End Function
+
+    Public Function Reply(title As String, answer As Action(Of Form)) As Dialog
+        Return New Dialog With {.Title = title, .Answer = answer}
+    End Function
+
+    ''' <summary>
+    ''' Fails on an error in the body, on a dialog it did not expect, or on one that never came.
+    ''' Forms still open at the end are disposed.
+    ''' </summary>
+    Public Sub Run(body As Action, ParamArray dialogs As Dialog())
+        pending = New Queue(Of Dialog)(dialogs)
+        unexpected = New List(Of String)
+        answered = New HashSet(Of Form)
+        Dim failure As Exception = Nothing
+        Dim thread As New Threading.Thread(
+            Sub()
+                Using timer As New Timer With {.Interval = 50}
+                    AddHandler timer.Tick, AddressOf AnswerNewestDialog
+                    timer.Start()
+                    Try
+                        body()
+                    Catch ex As Exception
+                        failure = ex
+                    End Try
+                End Using
+                For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    open.Dispose()
+                Next
+            End Sub)
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        thread.Join()
+        If failure IsNot Nothing Then Throw New Exception("The test's body failed", failure)
+        Assert.Empty(unexpected)
+        Assert.Empty(pending.Select(Function(d) d.Title))
+    End Sub
+
+    Private Sub AnswerNewestDialog(sender As Object, e As EventArgs)
+        Dim newest As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        ' The validation dialog closes itself once the server has answered.
+        If newest Is Nothing OrElse TypeOf newest Is frmDownloadProgress OrElse Not answered.Add(newest) Then Return
+        If pending.Count > 0 AndAlso pending.Peek().Title = newest.Text Then
+            Dim answer As Action(Of Form) = pending.Dequeue().Answer
+            newest.BeginInvoke(Sub() answer(newest))
+        Else
+            unexpected.Add(newest.Text)
+            newest.BeginInvoke(Sub() newest.DialogResult = DialogResult.Cancel)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Starts from nothing stored: no settings, no cache files, AccountDetails and the forms'
+    ''' shared state at their defaults.
+    ''' </summary>
+    Public Sub Fresh()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\OLConfCall", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings", False)
+        IO.File.Delete(CacheFile)
+        IO.File.Delete(Environment.GetEnvironmentVariable("TEMP") & "\cache-temp.xml")
+        For Each field As FieldInfo In GetType(AccountDetails).GetFields()
+            field.SetValue(Nothing, If(field.FieldType Is GetType(String), String.Empty, Activator.CreateInstance(field.FieldType)))
+        Next
+        frmMCConfSettings.Settings = Nothing
+        frmMCConfSettings.ClosePlugin = False
+        frmAccountSettings.AccountSettings = Nothing
+        frmNewInfo.ViaScheduleNewConferenceForm = False
+    End Sub
+
+    Public ReadOnly Property CacheFile As String
+        Get
+            Return Environment.GetEnvironmentVariable("TEMP") & "\cache.xml"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Starts the add-in in the Outlook stand-in, as its start command does, and shows the
+    ''' ribbon window. The host sets Globals once per start, as Outlook does once per process.
+    ''' </summary>
+    Public Function StartOutlook() As RibbonWindow
+        For Each name As String In {"_ThisAddIn", "_factory"}
+            GetType(OutlookAddIn1.Globals).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+        Next
+        Dim window As New RibbonWindow(Host.LoadAddIn(GetType(OutlookAddIn1.ThisAddIn).Assembly.Location))
+        window.Show()
+        Return window
+    End Function
+
+    ''' <summary>
+    ''' Clicks a ribbon button, on its tab, as a user does.
+    ''' </summary>
+    Public Sub Click(window As RibbonWindow, tab As String, button As String)
+        window.Tabs.SelectedTab = window.Tabs.TabPages.Cast(Of TabPage).First(Function(p) p.Text = tab)
+        CType(window.Tabs.SelectedTab.Controls.Find(button, True)(0), Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The open form of the given type, which the code showed without a modal loop.
+    ''' </summary>
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).Last()
+    End Function
+End Module
