@@ -51,7 +51,7 @@ Friend Module Ui
             End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.Start()
-        thread.Join()
+        Assert.True(thread.Join(TimeSpan.FromSeconds(60)), "The test's body did not end: " & String.Join(", ", unexpected))
         If failure IsNot Nothing Then Throw New Exception("The test's body failed", failure)
         Assert.Empty(unexpected)
         Assert.Empty(pending.Select(Function(d) d.Title))
@@ -63,7 +63,15 @@ Friend Module Ui
         If newest Is Nothing OrElse TypeOf newest Is frmDownloadProgress OrElse Not answered.Add(newest) Then Return
         If pending.Count > 0 AndAlso pending.Peek().Title = newest.Text Then
             Dim answer As Action(Of Form) = pending.Dequeue().Answer
-            newest.BeginInvoke(Sub() answer(newest))
+            newest.BeginInvoke(
+                Sub()
+                    Try
+                        answer(newest)
+                    Catch ex As Exception
+                        unexpected.Add(newest.Text & ": " & ex.ToString())
+                        newest.Dispose()
+                    End Try
+                End Sub)
         Else
             unexpected.Add(newest.Text)
             newest.BeginInvoke(Sub() newest.DialogResult = DialogResult.Cancel)
@@ -113,6 +121,58 @@ Friend Module Ui
     Public Sub Click(window As RibbonWindow, tab As String, button As String)
         window.Tabs.SelectedTab = window.Tabs.TabPages.Cast(Of TabPage).First(Function(p) p.Text = tab)
         CType(window.Tabs.SelectedTab.Controls.Find(button, True)(0), Button).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Settings as saved after validating the account with chairperson code 123456 in this build.
+    ''' </summary>
+    Public Sub SaveValidatedSettings()
+        RegistrySettings.Name = "Pat Pro"
+        RegistrySettings.ChairpersonCode = "123456"
+        RegistrySettings.ParticipantCode = "654321"
+        RegistrySettings.TollFreeDialIn = "1-800-555-0100"
+        RegistrySettings.LocalDialIn = "416-555-0100"
+        RegistrySettings.DialIn = True
+        RegistrySettings.PasscodesValidated = True
+        RegistrySettings.Installed = True
+        RegistrySettings.Version = GetType(frmMCConfSettings).Assembly.GetName().Version.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Writes cache.xml as the numbers server stand-in answers for the account with that
+    ''' chairperson code.
+    ''' </summary>
+    Public Sub WriteCache(chairperson As String)
+        Dim accounts As New XmlDocument
+        accounts.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "accounts.xml"))
+        Dim response As New XmlDocument
+        response.LoadXml("<response><status>OK</status></response>")
+        For Each child As XmlNode In accounts.SelectSingleNode("//entry[@chairperson='" & chairperson & "']").SelectNodes("*")
+            response.DocumentElement.AppendChild(response.ImportNode(child, True))
+        Next
+        response.Save(CacheFile)
+    End Sub
+
+    ''' <summary>
+    ''' What the Outlook stand-in displays while the action runs: the appointment's fields.
+    ''' </summary>
+    Public Function Displayed(action As Action) As String
+        Dim standardOutput As IO.TextWriter = Console.Out
+        Dim output As New IO.StringWriter
+        Console.SetOut(output)
+        Try
+            action()
+        Finally
+            Console.SetOut(standardOutput)
+        End Try
+        Return output.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Clicks a list's entry, or another control, as the mouse does.
+    ''' </summary>
+    Public Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
     ''' <summary>

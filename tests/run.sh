@@ -10,4 +10,4 @@ server=$(bash stubs/NumbersServer/up.sh)
 trap '[ -z "$server" ] || $as_root kill $server' EXIT
 run=$(mktemp -d)
 mkdir "$run/home" "$run/temp"
-HOME=$run/home TEMP=$run/temp MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/net48/Tests.dll
+HOME=$run/home TEMP=$run/temp MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/net48/Tests.dll -noshadow
