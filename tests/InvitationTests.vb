@@ -132,4 +132,34 @@ Public Class InvitationTests
         Assert.Contains("     Please join my conference call at the appointed date and time.", cleared)
     End Sub
 
+    <Fact>
+    Public Sub InfoFormShowsAboutRemembersItsBoxAndSchedulesWhenOpenedForIt()
+        Dim body As String = Nothing
+        Ui.Run(
+            Sub()
+                Ui.Fresh()
+                Ui.SaveValidatedSettings()
+                RegistrySettings.Installed = False
+                frmMCConfSettings.Settings = New frmMCConfSettings
+                frmNewInfo.ViaScheduleNewConferenceForm = True
+                Dim info As New frmNewInfo
+                info.AboutBtn.PerformClick()
+                info.cbNoShowForm.Checked = True
+                body = Ui.Displayed(Sub() info.OkButton.PerformClick())
+                Assert.False(info.Visible)
+                Assert.True(RegistrySettings.DontShowFormOnStartUp)
+                Assert.False(frmNewInfo.ViaScheduleNewConferenceForm)
+            End Sub,
+            Ui.Reply("About",
+                     Sub(f)
+                         Dim about = CType(f, frmAbout)
+                         Assert.NotEmpty(about.lblName.Text)
+                         Assert.Equal(getbrandedmsg(BRANDNAME, 0), about.lblName.Text)
+                         Assert.Equal(getbrandedmsg(BRANDCOPYRIGHT, 0), about.lblCopyright.Text)
+                         Assert.Equal(getbrandedmsg(BRANDLOCAL, 0), about.lblLocal.Text)
+                         about.OK_Button.PerformClick()
+                     End Sub))
+        Assert.Contains("Participant Code:" & vbTab & "654321 #", body)
+    End Sub
+
 End Class

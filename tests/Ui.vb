@@ -1,5 +1,7 @@
 Imports System.Reflection
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' A dialog a test expects, by its title, and how the test answers it.
 ''' </summary>
@@ -9,13 +11,15 @@ Friend Class Dialog
 End Class
 
 ''' <summary>
-''' Runs a test's body on a thread of its own, as the add-in runs on Outlook's, and answers the
-''' message boxes and modal dialogs it meets in the order given, from a timer on that thread.
+''' Runs a test's body on the thread kept for the forms, as the add-in runs on Outlook's, and
+''' answers the message boxes and modal dialogs it meets in the order given, from a timer there.
 ''' </summary>
 Friend Module Ui
     Private pending As Queue(Of Dialog)
     Private unexpected As List(Of String)
     Private answered As HashSet(Of Form)
+    Private lastSeen As Form
+    Private seenTicks As Integer
 
     Public Function Reply(title As String, result As DialogResult) As Dialog
         Return New Dialog With {.Title = title, .Answer = Sub(f) f.DialogResult = result}
@@ -34,7 +38,8 @@ Friend Module Ui
         unexpected = New List(Of String)
         answered = New HashSet(Of Form)
         Dim failure As Exception = Nothing
-        Dim thread As New Threading.Thread(
+        Dim finished As New Threading.ManualResetEventSlim
+        work.Add(
             Sub()
                 Using timer As New Timer With {.Interval = 50}
                     AddHandler timer.Tick, AddressOf AnswerNewestDialog
@@ -48,17 +53,41 @@ Friend Module Ui
                 For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
                     open.Dispose()
                 Next
+                finished.Set()
             End Sub)
-        thread.SetApartmentState(Threading.ApartmentState.STA)
-        thread.Start()
-        Assert.True(thread.Join(TimeSpan.FromSeconds(60)), "The test's body did not end: " & String.Join(", ", unexpected))
+        Assert.True(finished.Wait(TimeSpan.FromSeconds(60)), "The test's body did not end: " & String.Join(", ", unexpected))
         If failure IsNot Nothing Then Throw New Exception("The test's body failed", failure)
         Assert.Empty(unexpected)
         Assert.Empty(pending.Select(Function(d) d.Title))
     End Sub
 
+    ''' <summary>
+    ''' Every test's body runs on this one thread: WinForms under Mono posts the completion of
+    ''' background work to the thread that first showed a form.
+    ''' </summary>
+    Private ReadOnly work As Concurrent.BlockingCollection(Of Action) = StartUiThread()
+
+    Private Function StartUiThread() As Concurrent.BlockingCollection(Of Action)
+        Dim queue As New Concurrent.BlockingCollection(Of Action)
+        Dim thread As New Threading.Thread(
+            Sub()
+                For Each item As Action In queue.GetConsumingEnumerable()
+                    item()
+                Next
+            End Sub) With {.IsBackground = True}
+        thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.Start()
+        Return queue
+    End Function
+
     Private Sub AnswerNewestDialog(sender As Object, e As EventArgs)
         Dim newest As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        ' A dialog is answered once it has been the newest for a few ticks, when its loop runs:
+        ' one shown from background work may be visible before.
+        If newest IsNot lastSeen Then seenTicks = 0
+        lastSeen = newest
+        seenTicks += 1
+        If seenTicks < 4 Then Return
         ' The validation dialog closes itself once the server has answered.
         If newest Is Nothing OrElse TypeOf newest Is frmDownloadProgress OrElse Not answered.Add(newest) Then Return
         If pending.Count > 0 AndAlso pending.Peek().Title = newest.Text Then
