@@ -26,6 +26,7 @@ Public Class ValidationTests
                      Sub(f)
                          Dim account = CType(f, frmAccountSettings)
                          Assert.Equal("Dana Dial", account.txtName.Text)
+                         Assert.Equal("24680", account.txtHostCode.Text)
                          numbers.AddRange(account.lstNorthAmerican800Numbers.Items.Cast(Of AccessNumber).Select(Function(n) n.PhoneNumber))
                          f.Close()
                      End Sub))

@@ -170,7 +170,7 @@ Public Class frmDownloadProgress
                     frmMCConfSettings.Settings.OkButton.Enabled = True
                     If frmAccountSettings.AccountSettings Is Nothing Or frmMCConfSettings.ClosePlugin Then
                         frmAccountSettings.AccountSettings = New frmAccountSettings
-                        frmAccountSettings.AccountSettings.shortcut = True
+                        frmAccountSettings.AccountSettings.shortcut = False
                         Dim response As New XmlDocument()
 
                         response.Load(response_cache_file)
