@@ -1,9 +1,9 @@
+' Stands in for Outlook and its VSTO runtime, which can't be had here: "Outlook.exe <add-in
+' assembly>" loads the add-in as Outlook does and shows its ribbon in one window.
 Imports Microsoft.Office.Core
 Imports Microsoft.Office.Tools.Outlook
 Imports OutlookApplication = Microsoft.Office.Interop.Outlook.Application
 
-' Stands in for Outlook and its VSTO runtime, which can't be had here: "Outlook.exe <add-in
-' assembly>" loads the add-in as Outlook does and shows its ribbon in one window.
 Public Module Host
 
     <STAThread()>
