@@ -34,34 +34,40 @@ Public Class RuleTests
 
     <Fact>
     Public Sub FormChangeListenerFindsChangesFromTheDefaultsAndRestoresThem()
-        Using form As New Form
-            Dim name As New TextBox With {.Name = "txtName", .Text = "Pat"}
-            Dim flag As New CheckBox With {.Name = "chxFlag"}
-            Dim group As New GroupBox With {.Name = "grpInfo"}
-            group.Controls.Add(flag)
-            form.Controls.AddRange({name, group})
-            Dim listener As New FormChangeListener(form)
-            listener.RememberDefaults()
-            Assert.False(listener.DetectedFormChanges())
-            name.Text = "Dana"
-            flag.Checked = True
-            Assert.True(listener.DetectedFormChanges())
-            Assert.Equal("Dana", listener.Changes("txtName"))
-            Assert.Equal("True", listener.Changes("chxFlag"))
-            listener.RestoreDefaults()
-            Assert.Equal("Pat", name.Text)
-            Assert.False(flag.Checked)
-            Assert.False(listener.DetectedFormChanges())
-        End Using
+        Ui.Run(
+            Sub()
+                Dim form As New Form
+                Dim name As New TextBox With {.Name = "txtName", .Text = "Pat"}
+                Dim flag As New CheckBox With {.Name = "chxFlag"}
+                Dim group As New GroupBox With {.Name = "grpInfo"}
+                group.Controls.Add(flag)
+                form.Controls.AddRange({name, group})
+                Dim listener As New FormChangeListener(form)
+                listener.RememberDefaults()
+                Assert.False(listener.DetectedFormChanges())
+                name.Text = "Dana"
+                flag.Checked = True
+                Assert.True(listener.DetectedFormChanges())
+                Assert.Equal("Dana", listener.Changes("txtName"))
+                Assert.Equal("True", listener.Changes("chxFlag"))
+                listener.RestoreDefaults()
+                Assert.Equal("Pat", name.Text)
+                Assert.False(flag.Checked)
+                Assert.False(listener.DetectedFormChanges())
+                form.Dispose()
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub OnlyALaterVersionIsOutOfDate()
-        Using progress As New frmDownloadProgress
-            Assert.True(progress.IsOutOfDate("2.0.0.0", "1.0.0.0"))
-            Assert.False(progress.IsOutOfDate("1.0.0.0", "1.0.0.0"))
-            Assert.False(progress.IsOutOfDate("1.0.0.0", "2.0.0.0"))
-        End Using
+        Ui.Run(
+            Sub()
+                Dim progress As New frmDownloadProgress
+                Assert.True(progress.IsOutOfDate("2.0.0.0", "1.0.0.0"))
+                Assert.False(progress.IsOutOfDate("1.0.0.0", "1.0.0.0"))
+                Assert.False(progress.IsOutOfDate("1.0.0.0", "2.0.0.0"))
+                progress.Dispose()
+            End Sub)
     End Sub
 
 End Class

@@ -84,7 +84,10 @@ Public Class SettingsTests
                 Assert.Equal(String.Empty, RegistrySettings.Name)
                 settings.HostCode.Text = "123456"
                 Assert.True(settings.SaveChanges())
-                Assert.Equal("123456", RegistrySettings.ChairpersonCode)
+                AccountDetails.ChairpersonCode = String.Empty
+                settings.LoadRegistryData()
+                Assert.Equal("123456", AccountDetails.ChairpersonCode)
+                Assert.True(AccountDetails.PasscodeValidated)
             End Sub,
             Ui.Reply("Information Required", DialogResult.OK))
     End Sub

@@ -31,7 +31,7 @@ Friend Module Ui
 
     ''' <summary>
     ''' Fails on an error in the body, on a dialog it did not expect, or on one that never came.
-    ''' Forms still open at the end are disposed.
+    ''' Forms still open at the end are disposed, Outlook's window closed.
     ''' </summary>
     Public Sub Run(body As Action, ParamArray dialogs As Dialog())
         pending = New Queue(Of Dialog)(dialogs)
@@ -51,6 +51,8 @@ Friend Module Ui
                     End Try
                 End Using
                 For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    ' Outlook's window shuts the add-in down as it closes.
+                    If TypeOf open Is RibbonWindow Then open.Close()
                     open.Dispose()
                 Next
                 finished.Set()
@@ -62,8 +64,8 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Every test's body runs on this one thread: WinForms under Mono posts the completion of
-    ''' background work to the thread that first showed a form.
+    ''' Every test's body that makes a control runs on this one thread: WinForms under Mono posts
+    ''' the completion of background work to the thread that made the first control.
     ''' </summary>
     Private ReadOnly work As Concurrent.BlockingCollection(Of Action) = StartUiThread()
 
