@@ -12,20 +12,15 @@ Namespace Microsoft.Office.Interop.Outlook
     End Enum
 
     Public Enum OlImportance
-        olImportanceLow = 0
-        olImportanceNormal = 1
         olImportanceHigh = 2
     End Enum
 
     Public Enum OlMeetingStatus
-        olNonMeeting = 0
         olMeeting = 1
     End Enum
 
     Public Enum OlBusyStatus
-        olFree = 0
         olTentative = 1
-        olBusy = 2
     End Enum
 
     Public Class Application
