@@ -14,7 +14,8 @@ Public Class RegistrySettings
     End Sub
 
     Private Shared Function GetFlag(ByVal name As String) As Boolean
-        Return GetText(name) <> String.Empty AndAlso CBool(GetText(name))
+        Dim text As String = GetText(name)
+        Return text <> String.Empty AndAlso CBool(text)
     End Function
 
     Public Shared Property AccountLanguage As String
@@ -181,7 +182,8 @@ Public Class RegistrySettings
 
     Public Shared Property LocalDialInType As Integer
         Get
-            Return If(GetText("LocalDialInType") = String.Empty, 2, CInt(GetText("LocalDialInType")))
+            Dim text As String = GetText("LocalDialInType")
+            Return If(text = String.Empty, 2, CInt(text))
         End Get
         Set(ByVal value As Integer)
             SetText("LocalDialInType", value)

@@ -81,7 +81,7 @@ Public Class RibbonWindow
         Dim onLoad As String = customUI.DocumentElement.GetAttribute("onLoad")
         If onLoad <> String.Empty Then CallByName(ribbon, onLoad, CallType.Method, Me)
         For Each tab As XmlElement In customUI.GetElementsByTagName("tab")
-            Dim page As New TabPage(If(tab.GetAttribute("label"), String.Empty))
+            Dim page As New TabPage(tab.GetAttribute("label"))
             If page.Text = String.Empty Then page.Text = tab.GetAttribute("idMso")
             Dim isCalendar As Boolean = tab.GetAttribute("idMso") = "TabCalendar"
             Dim row As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
