@@ -34,6 +34,32 @@ Public Class ValidationTests
     End Sub
 
     <Fact>
+    Public Sub CancelAnsweringYesValidatesOnceAndSavesTheEdits()
+        Dim closeAccount As Dialog = Ui.Reply("Account Settings", Sub(f) f.Close())
+        Ui.Run(
+            Sub()
+                Ui.Fresh()
+                Ui.SaveValidatedSettings()
+                frmMCConfSettings.Settings = New frmMCConfSettings
+                frmMCConfSettings.Settings.Show()
+                frmMCConfSettings.Settings.UserName.Text = "Pat Prowse"
+                frmMCConfSettings.Settings.CnclButton.PerformClick()
+                Assert.Equal("Pat Prowse", RegistrySettings.Name)
+                frmMCConfSettings.Settings = New frmMCConfSettings
+                Dim changed As frmMCConfSettings = frmMCConfSettings.Settings
+                changed.Show()
+                changed.HostCode.Text = "24680"
+                changed.GuestCode.Text = "13579"
+                changed.CnclButton.PerformClick()
+                Assert.Equal("24680", RegistrySettings.ChairpersonCode)
+                Assert.False(changed.Visible)
+            End Sub,
+            Ui.Reply("Save Changes", DialogResult.Yes), Ui.Reply("Passcodes Validated", DialogResult.OK), closeAccount,
+            Ui.Reply("Save Changes", DialogResult.Yes), Ui.Reply("New Version Available", DialogResult.OK),
+            Ui.Reply("Passcodes Validated", DialogResult.OK), closeAccount)
+    End Sub
+
+    <Fact>
     Public Sub UnknownCodesAreInvalid()
         Ui.Run(
             Sub()

@@ -101,13 +101,13 @@ Public Class frmDownloadProgress
     End Sub
 
     Private Sub frmDownloadProgress_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If RegistrySettings.ChairpersonCode <> String.Empty Then
+        If RegistrySettings.ChairpersonCode <> String.Empty And frmMCConfSettings.Settings Is Nothing Then
             chairperson_code = RegistrySettings.ChairpersonCode
         ElseIf frmMCConfSettings.Settings IsNot Nothing Then
             chairperson_code = frmMCConfSettings.Settings.HostCode.Text
         End If
 
-        If RegistrySettings.ParticipantCode <> String.Empty Then
+        If RegistrySettings.ParticipantCode <> String.Empty And frmMCConfSettings.Settings Is Nothing Then
             participant_code = RegistrySettings.ParticipantCode
         ElseIf frmMCConfSettings.Settings IsNot Nothing Then
             participant_code = frmMCConfSettings.Settings.GuestCode.Text
@@ -200,7 +200,7 @@ Public Class frmDownloadProgress
     End Sub
 
     Public Function IsOutOfDate(latest As String, current As String) As Boolean
-        If latest.CompareTo(current) = 1 Then
+        If New Version(latest).CompareTo(New Version(current)) = 1 Then
             Return True
         Else
             Return False
@@ -210,8 +210,8 @@ Public Class frmDownloadProgress
         Try
             Dim random As New Random()
 
-            Dim h_param As String = EncryptAES(chairperson_code.Trim, "CHAIR_KEY_HERE__", "CHAIR_IV_HERE___")
-            Dim g_param As String = EncryptAES(participant_code.Trim, "GUEST_KEY_HERE__", "GUEST_IV_HERE___")
+            Dim h_param As String = Uri.EscapeDataString(EncryptAES(chairperson_code.Trim, "CHAIR_KEY_HERE__", "CHAIR_IV_HERE___"))
+            Dim g_param As String = Uri.EscapeDataString(EncryptAES(participant_code.Trim, "GUEST_KEY_HERE__", "GUEST_IV_HERE___"))
             Dim checkcodes_url As String = ""
 
             If Not AccountDetails.Version = String.Empty Then
@@ -276,17 +276,16 @@ Public Class frmDownloadProgress
 
                     AccountDetails.ChairpersonCode = chairperson_code.Trim
 
-                    If IO.File.Exists(response_cache_file) Then
-                        response_file.Save(response_cache_temp_file)
-                    Else
-                        response_file.Save(response_cache_file)
-                    End If
-
-                    response.Close()
+                    ' Moved over the cache once validation completes, dropped when it is cancelled.
+                    response_file.Save(response_cache_temp_file)
                 End If
             End If
+
+            response.Close()
         Catch ex As Exception
             Debug.Print(ex.Message)
+            MessageBox.Show(My.Resources.msgInvalidPasscodes, My.Resources.ttlInvalidPasscodes, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Me.CanValidate = False
         End Try
     End Sub
 

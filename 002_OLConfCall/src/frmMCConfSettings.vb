@@ -21,8 +21,9 @@ Public Class frmMCConfSettings
         new_info_form.Show()
     End Sub
     Private Sub CleanUp()
-        CleanUpButDontClose()
+        ' Closed first, so that FormClosing still sees ClosePlugin.
         Me.Close()
+        CleanUpButDontClose()
     End Sub
     ''' <summary>
     ''' Clears the shared instance, resets ClosePlugin so the next opening starts from defaults, and
@@ -59,10 +60,7 @@ Public Class frmMCConfSettings
                     ' If validation fails, the form stays open with the user's edits and nothing
                     ' is saved.
                     If AccountDetails.PasscodeValidated Then
-                        ' Only changed passcodes are written here.
-                        If ClosePlugin Then
-                            Me.SaveChanges()
-                        End If
+                        Me.SaveChanges()
                         CleanUp()
                     End If
                 ElseIf result = Windows.Forms.DialogResult.No Then
@@ -512,6 +510,7 @@ Public Class frmMCConfSettings
                     CleanUp()
                 End If
             ElseIf result = Windows.Forms.DialogResult.No Then
+                SaveAlreadyOffered = True
                 CleanUp()
             End If
         Else

@@ -14,7 +14,7 @@ Module Program
             Dim result As String = "404"
             Dim bytes As Byte() = {}
             If context.Request.RawUrl.Contains("checkcodes") Then
-                Dim answer As XmlDocument = CheckCodes(context.Request.RawUrl, dataFile)
+                Dim answer As XmlDocument = CheckCodes(context.Request.QueryString, dataFile)
                 result = answer.DocumentElement.Item("status").InnerText
                 bytes = Encoding.UTF8.GetBytes(answer.OuterXml)
                 context.Response.ContentType = "text/xml"
@@ -27,16 +27,8 @@ Module Program
         Loop
     End Sub
 
-    ' Takes h and g from the raw query, where base64 text is not URL-encoded.
-    Function CheckCodes(rawUrl As String, dataFile As String) As XmlDocument
-        Dim query As New Dictionary(Of String, String)
-        Dim start As Integer = rawUrl.IndexOf("?")
-        If start >= 0 Then
-            For Each pair As String In rawUrl.Substring(start + 1).Split("&"c)
-                Dim eq As Integer = pair.IndexOf("=")
-                If eq > 0 Then query(pair.Substring(0, eq)) = pair.Substring(eq + 1)
-            Next
-        End If
+    ' Takes h and g from the query, URL-decoded as a web server does.
+    Function CheckCodes(query As Collections.Specialized.NameValueCollection, dataFile As String) As XmlDocument
         Dim response As New XmlDocument
         Dim root As XmlElement = response.AppendChild(response.CreateElement("response"))
         Dim status As XmlElement = root.AppendChild(response.CreateElement("status"))
