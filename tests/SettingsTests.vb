@@ -13,6 +13,11 @@ Public Class SettingsTests
                 RegistrySettings.Version = My.Application.Info.Version.ToString
                 Dim window As RibbonWindow = Ui.StartOutlook()
                 Ui.Click(window, "Tasks", "SettingsTasks")
+                Dim language As frmLanguage = Ui.OpenForm(Of frmLanguage)()
+                Assert.True(language.Visible)
+                language.cbbLanguage.SelectedIndex = 0
+                language.btnOk.PerformClick()
+                Assert.Equal("en-ca", RegistrySettings.ProfileLanguage)
                 Dim settings As frmMCConfSettings = Ui.OpenForm(Of frmMCConfSettings)()
                 Assert.Same(frmMCConfSettings.Settings, settings)
                 Assert.Equal("Pat Pro", settings.UserName.Text)
@@ -35,12 +40,19 @@ Public Class SettingsTests
                 settings.OkButton.PerformClick()
                 Assert.Equal("Pat Prowse", RegistrySettings.Name)
                 Assert.False(settings.Visible)
+                Dim declined As New frmMCConfSettings
+                declined.Show()
+                declined.UserName.Text = "Pat P."
+                declined.OkButton.PerformClick()
+                Assert.False(declined.Visible)
+                Assert.Equal("Pat Prowse", RegistrySettings.Name)
                 Dim unchanged As New frmMCConfSettings
                 unchanged.Show()
                 unchanged.OkButton.PerformClick()
                 Assert.False(unchanged.Visible)
             End Sub,
-            Ui.Reply("Save Changes", DialogResult.Yes))
+            Ui.Reply("Save Changes", DialogResult.Yes),
+            Ui.Reply("Save Changes", DialogResult.No))
     End Sub
 
     <Fact>

@@ -38,7 +38,7 @@ Public Class frmLanguage
     ' Needs to load frmMCConfSettings, but the first time the application starts
     ' With some language.
     Private Sub Language_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim AppLanguage As String = "en-Ca"
+        Dim AppLanguage As String = CultureHelper.GetCulture(RegistrySettings.ProfileLanguage)
         ' Set before the settings window is created so its resources load in this culture.
         Thread.CurrentThread.CurrentUICulture = New CultureInfo(AppLanguage)
 
