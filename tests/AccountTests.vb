@@ -49,7 +49,7 @@ Public Class AccountTests
     End Sub
 
     <Fact>
-    Public Sub RestoreDefaultsAndCancelAnsweringNoUndoTheSelections()
+    Public Sub RestoreDefaultsClearSelectionsAndCancelAnsweringNoUndoOrKeepTheSelections()
         Dim selections As New List(Of Object)
         Ui.Run(
             Sub()
@@ -67,11 +67,37 @@ Public Class AccountTests
                          account.lstInternationalLocalNumbers.SelectedIndex = 0
                          Ui.Click(account.lstInternationalLocalNumbers)
                          selections.Add(AccountDetails.LocalPhoneNumberType)
+                         account.lstNorthAmericanLocalNumbers.SelectedIndex = 0
+                         Ui.Click(account.lstNorthAmericanLocalNumbers)
+                         account.btnClearSelections.PerformClick()
+                         selections.Add(AccountDetails.EnableBBDialInSupport)
                          account.btnCancel.PerformClick()
                      End Sub),
             Ui.Reply("Restore Defaults", DialogResult.Yes),
+            Ui.Reply("Clear Selections", DialogResult.No),
             Ui.Reply("Save Changes", DialogResult.No))
-        Assert.Equal(New Object() {"1-800-555-0101", "1-800-555-0100", 0}, selections)
+        Assert.Equal(New Object() {"1-800-555-0101", "1-800-555-0100", 0, True}, selections)
+    End Sub
+
+    <Fact>
+    Public Sub OkWithNoAccessNumberSelectedWarnsAndClosingThenStillReleasesTheSettingsWindow()
+        Dim settings As frmMCConfSettings = Nothing
+        Ui.Run(
+            Sub()
+                settings = OpenSettingsWithTheCache()
+                RegistrySettings.TollFreeDialIn = String.Empty
+                settings.btnAccountSettings.PerformClick()
+                Assert.True(settings.btnAccountSettings.Enabled)
+                Assert.Null(frmAccountSettings.AccountSettings)
+            End Sub,
+            Ui.Reply("Account Settings",
+                     Sub(f)
+                         Dim account = CType(f, frmAccountSettings)
+                         Ui.Click(account.lstNorthAmericanLocalNumbers)
+                         account.btnOK.PerformClick()
+                         f.Close()
+                     End Sub),
+            Ui.Reply("Access Number Required", DialogResult.OK))
     End Sub
 
 End Class

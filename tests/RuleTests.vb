@@ -30,6 +30,15 @@ Public Class RuleTests
         Assert.Equal("French", CultureHelper.GetFullLanguageName("FR-CA"))
         Assert.Equal("English", CultureHelper.GetFullLanguageName("English"))
         Assert.Equal(String.Empty, CultureHelper.GetFullLanguageName("english"))
+        Ui.Run(
+            Sub()
+                Dim advanced As New frmAdvanced With {.Text = String.Empty}
+                advanced.btnClearSubject.Text = String.Empty
+                CultureHelper.ChangeLanguage(advanced, "en-CA")
+                Assert.Equal("Advanced", advanced.Text)
+                Assert.Equal("Clear", advanced.btnClearSubject.Text)
+                advanced.Dispose()
+            End Sub)
     End Sub
 
     <Fact>
@@ -53,6 +62,10 @@ Public Class RuleTests
                 listener.RestoreDefaults()
                 Assert.Equal("Pat", name.Text)
                 Assert.False(flag.Checked)
+                Assert.False(listener.DetectedFormChanges())
+                name.Text = "Dana"
+                Assert.True(listener.DetectedFormChanges())
+                name.Text = "Pat"
                 Assert.False(listener.DetectedFormChanges())
                 form.Dispose()
             End Sub)

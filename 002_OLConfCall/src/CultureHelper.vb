@@ -9,19 +9,24 @@ Module CultureHelper
     ''' <param name="strCulture">Culture id.</param>
 
     Sub ChangeLanguage(ByVal _form As Form, ByVal strCulture As String)
-        ' A missing form is ignored. Only the form's direct controls are re-applied; controls
-        ' inside containers and the form itself keep their old resources. An unknown culture name
-        ' throws.
+        ' A missing form is ignored. The form's caption and every control, inside containers too,
+        ' are re-applied. An unknown culture name throws.
         If Not _form Is Nothing Then
             ' Get the component resource manager
             Dim resources As ComponentResourceManager = New ComponentResourceManager(_form.[GetType]())
+            resources.ApplyResources(_form, "$this", New CultureInfo(strCulture))
 
-            ' Loop over controls in the form
-            For Each ctrl As Control In _form.Controls
+            ' Loop over controls in the form and in its containers
+            Dim controls As New Queue(Of Control)(_form.Controls.Cast(Of Control))
+            While controls.Count > 0
+                Dim ctrl As Control = controls.Dequeue()
 
                 ' Apply the resource
                 resources.ApplyResources(ctrl, ctrl.Name, New CultureInfo(strCulture))
-            Next
+                For Each child As Control In ctrl.Controls
+                    controls.Enqueue(child)
+                Next
+            End While
         End If
     End Sub
 

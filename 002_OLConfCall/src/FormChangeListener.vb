@@ -107,8 +107,8 @@ Public Class FormChangeListener
                     'Determine if the control changed.
                     Dim found_control As Control = Me.form.Controls.Find(kvp.Key, True)(0)
 
-                    ' Only a value that differs from its default is added or updated; a control
-                    ' set back to its default keeps its entry until RemoveChange or ClearChanges.
+                    ' A value that differs from its default is added or updated; a control set
+                    ' back to its default loses its entry.
                     If Not GetControlValue(found_control) = kvp.Value Then
                         'value is different...
                         If Me.Changes.ContainsKey(kvp.Key) Then
@@ -117,10 +117,10 @@ Public Class FormChangeListener
                             End If
                         ElseIf Not Me.Changes.ContainsKey(kvp.Key) Then
                             Me.Changes.Add(kvp.Key, GetControlValue(found_control))
-                        Else
-                            'Is NOT different from default, so remove it from the list of changes.
-                            If Me.Changes(kvp.Key) = kvp.Value Then Me.Changes.Remove(kvp.Key)
                         End If
+                    Else
+                        'Is NOT different from default, so remove it from the list of changes.
+                        Me.RemoveChange(kvp.Key)
                     End If
                 Next
             End If

@@ -464,6 +464,8 @@ Public Class frmAccountSettings
                             "Access Number Required")
 
             flg_access_numbers_requirement_met = False
+            ' The dialog stays open, so closing it later asks and releases the main window again.
+            AddHandler Me.FormClosing, AddressOf frmAccount_FormClosing
 
         Else
 
@@ -558,6 +560,7 @@ Public Class frmAccountSettings
         'Note: UserName is loaded in LoadDataIntoScheduleNewConferenceForm() sub
 
         AccountDetails.UseAccountLanguage = Me.chxUseAccountLanguage.Checked
+        Dim previous_language As String = CultureHelper.GetFullLanguageName(AccountDetails.ProfileLanguage)
         ' The profile language changes only when the account-language box is checked.
         AccountDetails.ProfileLanguage = If(AccountDetails.UseAccountLanguage, CultureHelper.GetFullLanguageName(Me.ddLanguage.SelectedItem.ToString), AccountDetails.ProfileLanguage)
 
@@ -585,7 +588,7 @@ Public Class frmAccountSettings
         AccountDetails.EmailInvite = Details("use-email-invite")
         AccountDetails.UseEmailInvite = Details("use-email-invite") <> "No"
 
-        If AccountDetails.UseAccountLanguage Or AccountDetails.ProfileLanguage = CultureHelper.GetFullLanguageName(ddLanguage.SelectedItem.ToString) Then
+        If CultureHelper.GetFullLanguageName(AccountDetails.ProfileLanguage) <> previous_language Then
             MessageBox.Show(My.Resources.msgLanguageChanged, My.Resources.ttlLanguageChanged, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -715,7 +718,7 @@ Public Class frmAccountSettings
     Private Sub lstNorthAmericanLocalNumbers_Click(sender As Object, e As EventArgs) Handles lstNorthAmericanLocalNumbers.Click
         Me.lstInternationalLocalNumbers.SelectedIndex = -1
         AccountDetails.LocalPhoneNumberType = 1
-        AccountDetails.EnableBBDialInSupport = GetBBSupport(Me.lstNorthAmericanLocalNumbers.SelectedValue.ToString)
+        AccountDetails.EnableBBDialInSupport = GetBBSupport(Convert.ToString(Me.lstNorthAmericanLocalNumbers.SelectedValue))
     End Sub
 
     Private Sub btnRestoreDefaults_Click(sender As Object, e As EventArgs) Handles btnRestoreDefaults.Click
@@ -744,9 +747,9 @@ Public Class frmAccountSettings
                     kvp.Value.SelectedIndex = -1
                     fc.AddChange(kvp.Value.Name, String.Empty)
                 Next
-            End If
 
-            AccountDetails.EnableBBDialInSupport = False
+                AccountDetails.EnableBBDialInSupport = False
+            End If
 
         End If
 

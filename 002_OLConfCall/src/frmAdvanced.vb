@@ -84,7 +84,7 @@ Public Class frmAdvanced
             Me.cbIncludeWeb.Enabled = True
             Me.cbIncludeWeb.Checked = AccountDetails.UseWebConferencing
             If Not AccountDetails.WebService = String.Empty Then
-                Me.cbIncludeWeb.Text = String.Format("({0} ({1}", res.GetString("cbIncludeWeb.Text"), String.Format(My.Resources.lblWebShare, AccountDetails.WebService))
+                Me.cbIncludeWeb.Text = String.Format("{0} ({1})", res.GetString("cbIncludeWeb.Text"), String.Format(My.Resources.lblWebShare, AccountDetails.WebService))
             End If
         Else
             Me.cbIncludeWeb.Text = res.GetString("cbIncludeWeb.Text")

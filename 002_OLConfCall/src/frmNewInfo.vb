@@ -10,12 +10,14 @@ Public Class frmNewInfo
         'show the about form
         Dim aboutform As New frmAbout
         aboutform.ShowDialog()
+        aboutform.Dispose()
     End Sub
 
     Private Sub btnAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdvanced.Click
         Dim frmAdvanced As New frmAdvanced
         frmAdvanced.GetWebShareServiceName()
         frmAdvanced.ShowDialog()
+        frmAdvanced.Dispose()
     End Sub
 
     ''' <summary>
