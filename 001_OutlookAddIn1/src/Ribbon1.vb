@@ -60,6 +60,7 @@ Public Class Ribbon1
             Dim frmdownload As New frmDownloadProgress
             frmdownload.shortcut = True
             frmdownload.ShowDialog()
+            frmdownload.Dispose()
         End If
         'check if user is validated (register)
         If AccountDetails.PasscodeValidated Then

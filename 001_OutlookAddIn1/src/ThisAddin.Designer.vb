@@ -7,8 +7,6 @@ Partial Public Class ThisAddIn
     ''' le contenu de cette méthode avec l'éditeur de code.
     ''' </summary>
     Private Sub InternalStartup()
-        AddHandler Me.Startup, AddressOf Me.ThisAddIn_Startup
-        AddHandler Me.Shutdown, AddressOf Me.ThisAddIn_Shutdown
     End Sub
 
 #End Region
