@@ -83,11 +83,14 @@ Public Class InvitationTests
             Sub()
                 Ui.Fresh()
                 Ui.SaveValidatedSettings()
-                Dim settings As New frmMCConfSettings
+                frmMCConfSettings.Settings = New frmMCConfSettings
+                Dim settings As frmMCConfSettings = frmMCConfSettings.Settings
                 settings.Show()
                 settings.ScheduleNew.PerformClick()
                 Assert.True(Ui.OpenForm(Of frmNewInfo)().Visible)
                 Assert.True(frmNewInfo.ViaScheduleNewConferenceForm)
+                Ui.Displayed(Sub() Ui.OpenForm(Of frmNewInfo)().OkButton.PerformClick())
+                Assert.Same(settings, frmMCConfSettings.Settings)
                 AccountDetails.DontShowFormOnStartup = True
                 body = Ui.Displayed(Sub() settings.ScheduleNewConferenceToolStripMenuItem.PerformClick())
             End Sub)

@@ -128,7 +128,6 @@ Public Class frmMCConfSettings
         InitializeComponent()
         setbrand()
         ' Add any initialization after the InitializeComponent() call.
-        Settings = Nothing
         ' LoadRegistryData must run before LoadFormData, which reads HideChairpersonCode,
         ' WebConferencingAllowed and the other AccountDetails values filled here.
         LoadRegistryData()
