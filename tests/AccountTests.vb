@@ -6,9 +6,7 @@ Public Class AccountTests
         RegistrySettings.Country = "CA"
         RegistrySettings.LocalDialInType = 1
         Ui.WriteCache("123456")
-        frmMCConfSettings.Settings = New frmMCConfSettings
-        frmMCConfSettings.Settings.Show()
-        Return frmMCConfSettings.Settings
+        Return Ui.ShowSettings()
     End Function
 
     Private Shared Function Numbers(list As ListBox) As String()

@@ -83,9 +83,7 @@ Public Class InvitationTests
             Sub()
                 Ui.Fresh()
                 Ui.SaveValidatedSettings()
-                frmMCConfSettings.Settings = New frmMCConfSettings
-                Dim settings As frmMCConfSettings = frmMCConfSettings.Settings
-                settings.Show()
+                Dim settings As frmMCConfSettings = Ui.ShowSettings()
                 settings.ScheduleNew.PerformClick()
                 Assert.True(Ui.OpenForm(Of frmNewInfo)().Visible)
                 Assert.True(frmNewInfo.ViaScheduleNewConferenceForm)
@@ -104,8 +102,7 @@ Public Class InvitationTests
             Sub()
                 Ui.Fresh()
                 Ui.SaveValidatedSettings()
-                frmMCConfSettings.Settings = New frmMCConfSettings
-                frmMCConfSettings.Settings.Show()
+                Ui.ShowSettings()
                 Dim info As New frmNewInfo
                 info.btnAdvanced.PerformClick()
                 Assert.Equal("*"c, frmMCConfSettings.Settings.HostCode.PasswordChar)

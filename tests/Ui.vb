@@ -127,6 +127,15 @@ Friend Module Ui
         frmNewInfo.ViaScheduleNewConferenceForm = False
     End Sub
 
+    ''' <summary>
+    ''' Opens the settings window as the language form does: as the shared instance, shown.
+    ''' </summary>
+    Public Function ShowSettings() As frmMCConfSettings
+        frmMCConfSettings.Settings = New frmMCConfSettings
+        frmMCConfSettings.Settings.Show()
+        Return frmMCConfSettings.Settings
+    End Function
+
     Public ReadOnly Property CacheFile As String
         Get
             Return Environment.GetEnvironmentVariable("TEMP") & "\cache.xml"

@@ -2,12 +2,11 @@ Public Class ValidationTests
 
     Private Shared Function OpenSettings(host As String, guest As String) As frmMCConfSettings
         Ui.Fresh()
-        frmMCConfSettings.Settings = New frmMCConfSettings
-        frmMCConfSettings.Settings.Show()
-        frmMCConfSettings.Settings.UserName.Text = "Dana Dial"
-        frmMCConfSettings.Settings.HostCode.Text = host
-        frmMCConfSettings.Settings.GuestCode.Text = guest
-        Return frmMCConfSettings.Settings
+        Dim settings As frmMCConfSettings = Ui.ShowSettings()
+        settings.UserName.Text = "Dana Dial"
+        settings.HostCode.Text = host
+        settings.GuestCode.Text = guest
+        Return settings
     End Function
 
     <Fact>
@@ -40,14 +39,11 @@ Public Class ValidationTests
             Sub()
                 Ui.Fresh()
                 Ui.SaveValidatedSettings()
-                frmMCConfSettings.Settings = New frmMCConfSettings
-                frmMCConfSettings.Settings.Show()
-                frmMCConfSettings.Settings.UserName.Text = "Pat Prowse"
-                frmMCConfSettings.Settings.CnclButton.PerformClick()
+                Dim edited As frmMCConfSettings = Ui.ShowSettings()
+                edited.UserName.Text = "Pat Prowse"
+                edited.CnclButton.PerformClick()
                 Assert.Equal("Pat Prowse", RegistrySettings.Name)
-                frmMCConfSettings.Settings = New frmMCConfSettings
-                Dim changed As frmMCConfSettings = frmMCConfSettings.Settings
-                changed.Show()
+                Dim changed As frmMCConfSettings = Ui.ShowSettings()
                 changed.HostCode.Text = "24680"
                 changed.GuestCode.Text = "13579"
                 changed.CnclButton.PerformClick()
