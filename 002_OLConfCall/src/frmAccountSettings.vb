@@ -59,10 +59,10 @@ Public Class frmAccountSettings
         ' Must be filled before LoadAccessNumbers. Add throws on a duplicate key, so Load can run
         ' only once per instance.
         With Zones
-            .Add(1, Me.lstNorthAmericanLocalNumbers)
-            .Add(2, Me.lstInternationalLocalNumbers)
-            .Add(3, Me.lstNorthAmerican800Numbers)
-            .Add(4, Me.lstInternational800Numbers)
+            .Add(AccessNumber.ZoneType.NorthAmericanLocal, Me.lstNorthAmericanLocalNumbers)
+            .Add(AccessNumber.ZoneType.InternationalLocal, Me.lstInternationalLocalNumbers)
+            .Add(AccessNumber.ZoneType.NorthAmericanTollFree, Me.lstNorthAmerican800Numbers)
+            .Add(AccessNumber.ZoneType.InternationalTollFree, Me.lstInternational800Numbers)
         End With
 
         ' Runs before LoadAccessNumbers, which reads txtCountry, txtTollFreeNumber and
@@ -170,7 +170,7 @@ Public Class frmAccountSettings
 
             ' Type 1 is the North American local type, as set by
             ' lstNorthAmericanLocalNumbers_Click. Only that type gets the "+1" prefix.
-            If AccountDetails.LocalPhoneNumberType = 1 Then
+            If AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.NorthAmerican Then
                 Me.txtLocalNumber.Text = MakeValidTollFreeNumber(NormalizePhone(Me.Details("local-number")), "+1")
             Else
                 Me.txtLocalNumber.Text = Me.Details("local-number")
@@ -250,10 +250,10 @@ Public Class frmAccountSettings
             ' The account's own numbers are added with the account country, so they land in the
             ' home lists. Zone 3 goes to the North American toll-free list and zone 1 to the North
             ' American local list.
-            access_numbers.Add(New AccessNumber(3, txtCountry.Text, "Toll Free Canada & USA", Details("toll-free-number")))
+            access_numbers.Add(New AccessNumber(AccessNumber.ZoneType.NorthAmericanTollFree, txtCountry.Text, "Toll Free Canada & USA", Details("toll-free-number")))
             ' Normalized and given "+1" the same way txtLocalNumber is for type 1, so both produce
             ' equal strings. For example, "800-555-1234" becomes "+18005551234".
-            access_numbers.Add(New AccessNumber(1, txtCountry.Text, "Local Number", MakeValidTollFreeNumber(NormalizePhone(Details("local-number")), "+1")))
+            access_numbers.Add(New AccessNumber(AccessNumber.ZoneType.NorthAmericanLocal, txtCountry.Text, "Local Number", MakeValidTollFreeNumber(NormalizePhone(Details("local-number")), "+1")))
 
             'Step 2: Load Access Numbers into UI Control grouped by Zones
             For Each kvp As KeyValuePair(Of Integer, ListBox) In Zones
@@ -263,26 +263,26 @@ Public Class frmAccountSettings
                     Dim query As IEnumerable(Of AccessNumber) = Nothing
                     Dim binding_source As New BindingSource
 
-                    If kvp.Key = 1 Then
+                    If kvp.Key = AccessNumber.ZoneType.NorthAmericanLocal Then
 
-                        query = (From a As AccessNumber In access_numbers Where a.zone <= 2 And a.country_code = txtCountry.Text)
+                        query = (From a As AccessNumber In access_numbers Where a.zone <= AccessNumber.ZoneType.InternationalLocal And a.country_code = txtCountry.Text)
 
-                    ElseIf kvp.Key = 2 Then
+                    ElseIf kvp.Key = AccessNumber.ZoneType.InternationalLocal Then
 
                         ' In VB string comparison, <> Nothing also excludes empty codes.
-                        query = (From a As AccessNumber In access_numbers Where a.zone <= 2 And a.country_code <> txtCountry.Text And a.country_code <> Nothing)
+                        query = (From a As AccessNumber In access_numbers Where a.zone <= AccessNumber.ZoneType.InternationalLocal And a.country_code <> txtCountry.Text And a.country_code <> Nothing)
 
-                    ElseIf kvp.Key = 3 Then
+                    ElseIf kvp.Key = AccessNumber.ZoneType.NorthAmericanTollFree Then
 
                         ' Like matches any country_code containing the account country. An entry
                         ' whose code contains, but is not equal to, the account country matches
                         ' both zone 3 and zone 4. Wildcard characters in txtCountry act as
                         ' patterns.
-                        query = (From a As AccessNumber In access_numbers Where a.zone > 2 And a.country_code Like "*" & txtCountry.Text & "*")
+                        query = (From a As AccessNumber In access_numbers Where a.zone > AccessNumber.ZoneType.InternationalLocal And a.country_code Like "*" & txtCountry.Text & "*")
 
-                    ElseIf kvp.Key = 4 Then
+                    ElseIf kvp.Key = AccessNumber.ZoneType.InternationalTollFree Then
 
-                        query = (From a As AccessNumber In access_numbers Where a.zone > 2 And a.country_code <> txtCountry.Text)
+                        query = (From a As AccessNumber In access_numbers Where a.zone > AccessNumber.ZoneType.InternationalLocal And a.country_code <> txtCountry.Text)
 
                     End If
 
@@ -324,7 +324,7 @@ Public Class frmAccountSettings
 
             Dim access_number_entry As AccessNumber = DirectCast(acces_number, AccessNumber)
 
-            If access_number_entry.PhoneNumber = phone_number Then Return 1
+            If access_number_entry.PhoneNumber = phone_number Then Return AccountDetails.LocalPhoneType.NorthAmerican
 
         Next
 
@@ -332,11 +332,11 @@ Public Class frmAccountSettings
 
             Dim access_number_entry As AccessNumber = DirectCast(acces_number, AccessNumber)
 
-            If access_number_entry.PhoneNumber = phone_number Then Return 0
+            If access_number_entry.PhoneNumber = phone_number Then Return AccountDetails.LocalPhoneType.International
 
         Next
 
-        Return 2
+        Return AccountDetails.LocalPhoneType.None
 
     End Function
 
@@ -362,7 +362,7 @@ Public Class frmAccountSettings
                 local_dialin = MakeValidTollFreeNumber(NormalizePhone(Me.Details("local-number")), "+1")
 
                 'if dial In type is set to 2 (external or dynamic local dial-in... try to resolve the number from the xml response)
-                If AccountDetails.LocalPhoneNumberType = 2 Then AccountDetails.LocalPhoneNumberType = GetLocalPhoneType(local_dialin)
+                If AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.None Then AccountDetails.LocalPhoneNumberType = GetLocalPhoneType(local_dialin)
             Else
 
                 'When we are loading local_number from registry settings, this variable is decode properly in frmMCConf2 before
@@ -381,10 +381,10 @@ Public Class frmAccountSettings
             Me.lstInternationalLocalNumbers.SelectedIndex = -1
 
             ' Type 1 is North American local and type 0 is international local.
-            If AccountDetails.LocalPhoneNumberType = 1 Then
+            If AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.NorthAmerican Then
                 Dim local_number = MakeValidTollFreeNumber(Me.LoadTextField("local-number", RegistrySettings.LocalDialIn), "1-")
                 If Not PasscodesChanged(shortcut) Then Me.lstNorthAmericanLocalNumbers.SelectedValue = RegistrySettings.LocalDialIn
-            ElseIf AccountDetails.LocalPhoneNumberType = 0 Then
+            ElseIf AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.International Then
                 If Not PasscodesChanged(shortcut) Then Me.lstInternationalLocalNumbers.SelectedValue = RegistrySettings.LocalDialIn
             End If
 
@@ -711,13 +711,13 @@ Public Class frmAccountSettings
 
         ' Selecting an international local number clears the North American one; only one local
         ' number is kept.
-        AccountDetails.LocalPhoneNumberType = 0
+        AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.International
 
     End Sub
 
     Private Sub lstNorthAmericanLocalNumbers_Click(sender As Object, e As EventArgs) Handles lstNorthAmericanLocalNumbers.Click
         Me.lstInternationalLocalNumbers.SelectedIndex = -1
-        AccountDetails.LocalPhoneNumberType = 1
+        AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.NorthAmerican
         AccountDetails.EnableBBDialInSupport = GetBBSupport(Convert.ToString(Me.lstNorthAmericanLocalNumbers.SelectedValue))
     End Sub
 

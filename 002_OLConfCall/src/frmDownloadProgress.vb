@@ -268,7 +268,7 @@ Public Class frmDownloadProgress
                     AccountDetails.PasscodeValidated = True
                     RegistrySettings.PasscodesValidated = AccountDetails.PasscodeValidated
 
-                    AccountDetails.LocalPhoneNumberType = 2
+                    AccountDetails.LocalPhoneNumberType = AccountDetails.LocalPhoneType.None
 
                     AccountDetails.EnableBBDialInSupport = False
 

@@ -409,7 +409,7 @@ Public Class frmMCConfSettings
         AccountDetails.DialOut = RegistrySettings.DialOut
         ' Type 2 is the value Clear Settings writes; in that case AccountDetails keeps whatever
         ' type it already holds.
-        If RegistrySettings.LocalDialInType <> 2 Then 'Local Dial In Type
+        If RegistrySettings.LocalDialInType <> AccountDetails.LocalPhoneType.None Then 'Local Dial In Type
             AccountDetails.LocalPhoneNumberType = RegistrySettings.LocalDialInType
         End If
         AccountDetails.EnableBBDialInSupport = RegistrySettings.EnableBBDialInSupport
@@ -701,7 +701,7 @@ Public Class frmMCConfSettings
                 RegistrySettings.AccountLanguage = String.Empty
                 RegistrySettings.Country = String.Empty
                 RegistrySettings.UseAccountLanguage = False
-                RegistrySettings.LocalDialInType = 2
+                RegistrySettings.LocalDialInType = AccountDetails.LocalPhoneType.None
                 RegistrySettings.CanEditMessage = False
                 RegistrySettings.WebService = String.Empty
                 RegistrySettings.DialIn = False
