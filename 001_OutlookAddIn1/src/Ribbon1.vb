@@ -36,17 +36,13 @@ Public Class Ribbon1
         Dim Name As String = control.Id
         Select Case Name
             Case "ButtonMail"
-                Dim btn_bitmap As Bitmap = New Bitmap(My.Resources.cyriria_HD_ellipse_small)
-                Return btn_bitmap
+                Return New Bitmap(My.Resources.cyriria_HD_ellipse_small)
             Case "ButtonCalendar"
-                Dim btn_bitmap As Bitmap = New Bitmap(My.Resources.cyriria_HD_ellipse_small)
-                Return btn_bitmap
+                Return New Bitmap(My.Resources.cyriria_HD_ellipse_small)
             Case "ButtonPeople"
-                Dim btn_bitmap As Bitmap = New Bitmap(My.Resources.cyriria_HD_ellipse_small)
-                Return btn_bitmap
+                Return New Bitmap(My.Resources.cyriria_HD_ellipse_small)
             Case "ButtonTasks"
-                Dim btn_bitmap As Bitmap = New Bitmap(My.Resources.cyriria_HD_ellipse_small)
-                Return btn_bitmap
+                Return New Bitmap(My.Resources.cyriria_HD_ellipse_small)
         End Select
         Return Nothing
     End Function

@@ -7,7 +7,7 @@ Partial Public Class ThisAddIn
     Private Sub ThisAddIn_Startup() Handles Me.Startup
         ' Connected on startup with the Outlook Application; released by Dispose in
         ' ThisAddIn_Shutdown.
-        setupNotificationWatcher.Notifier_starter_alt.ConnectWithOutlook(CType(Globals.ThisAddIn.Application, Application))
+        setupNotificationWatcher.Notifier_starter_alt.ConnectWithOutlook(Globals.ThisAddIn.Application)
         Dim frmSettings As New frmMCConfSettings
         frmSettings.LoadRegistryData()
     End Sub

@@ -45,9 +45,9 @@ Public Class AccessNumber
                 ' toll-free.
                 .zone = Convert.ToInt16(number.Value.Item(0).Value)
             End If
-            .country_code = number.Value.Item(3).Value.ToString
-            .description = number.Value.Item(5).Value.ToString
-            .value = number.Key.ToString
+            .country_code = number.Value.Item(3).Value
+            .description = number.Value.Item(5).Value
+            .value = number.Key
             ' Only the exact lowercase text "true" enables support; "True" yields False.
             .bb_support_allowed = ((number.Value.Item(4).Value = "true") And (number.Value.Item(4).Value <> String.Empty))
         End With

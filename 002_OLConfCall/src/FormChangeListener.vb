@@ -53,9 +53,7 @@ Public Class FormChangeListener
         Try
 
             If c.GetType Is GetType(CheckBox) Then
-                Dim dummy As CheckBox = c
-                Dim CB_value As Boolean = dummy.Checked
-                Return CB_value.ToString
+                Return CType(c, CheckBox).Checked.ToString
             ElseIf c.GetType Is GetType(ComboBox) Then
                 Return CType(c, ComboBox).SelectedItem.ToString
             ElseIf c.GetType Is GetType(ListBox) Then

@@ -53,7 +53,7 @@ Public Class frmDownloadProgress
         Dim access_numbers_list As New Dictionary(Of String, XmlAttributeCollection)
 
         For Each account_node As XmlNode In response.Item("response").Item("account").ChildNodes
-            account_details.Add(account_node.Name, account_node.InnerText.ToString)
+            account_details.Add(account_node.Name, account_node.InnerText)
         Next
 
         For Each access_node As XmlNode In response.Item("response").Item("access").ChildNodes

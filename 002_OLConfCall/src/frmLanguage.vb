@@ -74,8 +74,6 @@ Public Class frmLanguage
     ''' <remarks></remarks>
     Private Sub RequireInfoIfNotInstalled()
 
-        Dim npageProp As Integer = 0
-
         ' Both codes must be non-empty to count as installed.
         If (RegistrySettings.ChairpersonCode.Length > 0) And (RegistrySettings.ParticipantCode.Length > 0) Then
             RegistrySettings.Installed = True

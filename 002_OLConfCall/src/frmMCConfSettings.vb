@@ -89,7 +89,7 @@ Public Class frmMCConfSettings
         ' Nothing and the loop throw. Repeated child names or repeated access numbers make
         ' Dictionary.Add throw ArgumentException.
         For Each child_node As Xml.XmlNode In response.Item("response").Item("account").ChildNodes
-            account_details.Add(child_node.Name, child_node.InnerText.ToString)
+            account_details.Add(child_node.Name, child_node.InnerText)
         Next
 
         Dim access_numbers_node_list As Xml.XmlNodeList = response.Item("response").Item("access").ChildNodes
@@ -218,7 +218,7 @@ Public Class frmMCConfSettings
                 body = body & "Toll Free Dial In: " & ControlChars.Tab & TollFreePhone.Text & ControlChars.NewLine
                 body = body & "Global Dial In: " & ControlChars.Tab & ControlChars.Tab & "https://numbers.cyriria.ca/?pc=" & GuestCode.Text & ControlChars.NewLine
             Else
-                If Me.LocalPhone.Text.ToString <> String.Empty Then
+                If Me.LocalPhone.Text <> String.Empty Then
                     strDialin = LocalPhone.Text
                 Else
                     'If we get to this point then it is likely that we are using billing backup numbers and thus we will insert the toll free number
@@ -272,11 +272,11 @@ Public Class frmMCConfSettings
                     body = body & "Or by Mobile TXT Link ^^" + ControlChars.NewLine
                     For Each node As Xml.XmlNode In sms_nodes
                         Dim line As String = "{0}smsto:{2}:{3}"
-                        Dim desc As String = node.Attributes.GetNamedItem("desc").Value.ToString & ":"
-                        Dim number As String = node.Attributes.GetNamedItem("number").Value.ToString
+                        Dim desc As String = node.Attributes.GetNamedItem("desc").Value & ":"
+                        Dim number As String = node.Attributes.GetNamedItem("number").Value
                         ' PadRight takes a total width, so a 10-character label is padded to 38
                         ' characters, and a label of 24 or more characters gets no padding.
-                        body = body + String.Format(line, desc.PadRight(48 - desc.Length, Convert.ToChar(" ")), ControlChars.Tab + ControlChars.Tab, number, Me.GuestCode.Text)
+                        body = body + String.Format(line, desc.PadRight(48 - desc.Length, " "c), ControlChars.Tab + ControlChars.Tab, number, Me.GuestCode.Text)
                         body = body + ControlChars.NewLine
                     Next
                     body = body + ControlChars.NewLine
@@ -445,8 +445,7 @@ Public Class frmMCConfSettings
 
         With Me.HostCode
             If AccountDetails.HideChairpersonCode Then
-                ' "*".Chars(0) is the Char '*', which masks the chairperson code.
-                .PasswordChar = "*".Chars(0)
+                .PasswordChar = "*"c
             End If
             .Text = RegistrySettings.ChairpersonCode
         End With
@@ -502,8 +501,7 @@ Public Class frmMCConfSettings
             Dim result = MessageBox.Show(My.Resources.msgSaveChangesShort, My.Resources.ttlSaveChanges, MessageBoxButtons.YesNo,
                 MessageBoxIcon.Question)
             If result = Windows.Forms.DialogResult.Yes Then
-                Dim result2 As Boolean = SaveChanges()
-                If result2 Then
+                If SaveChanges() Then
                     ' Removed so the Close inside CleanUp does not ask again.
                     RemoveHandler Me.FormClosing, AddressOf MCConfSettings_FormClosing
                     CleanUp()
@@ -626,10 +624,10 @@ Public Class frmMCConfSettings
                 Me.ScheduleNew.Enabled = AccountDetails.PasscodeValidated
                 Me.ScheduleNewConferenceToolStripMenuItem.Enabled = AccountDetails.PasscodeValidated
                 If AccountDetails.PasscodeValidated Then
-                    RegistrySettings.ParticipantCode = Me.GuestCode.Text.ToString
-                    RegistrySettings.ChairpersonCode = Me.HostCode.Text.ToString
+                    RegistrySettings.ParticipantCode = Me.GuestCode.Text
+                    RegistrySettings.ChairpersonCode = Me.HostCode.Text
                 End If
-                RegistrySettings.Name = Me.UserName.Text.ToString
+                RegistrySettings.Name = Me.UserName.Text
                 RegistrySettings.Country = AccountDetails.CountryCode
                 RegistrySettings.UseAccountLanguage = AccountDetails.UseAccountLanguage
                 RegistrySettings.LocalDialInType = AccountDetails.LocalPhoneNumberType
