@@ -59,13 +59,13 @@ Module Module1
         End Select
 
         'Now update the array list with the details
-        brand(0, 0) = brdname
-        brand(1, 0) = brdcpright
-        brand(2, 0) = brdweb
-        brand(3, 0) = brdemail
-        brand(4, 0) = brdtollfree
-        brand(5, 0) = brdlocal
-        brand(8, 0) = brddnld
+        brand(BRANDNAME, 0) = brdname
+        brand(BRANDCOPYRIGHT, 0) = brdcpright
+        brand(BRANDWEB, 0) = brdweb
+        brand(BRANDEMAIL, 0) = brdemail
+        brand(BRANDTOLLFREE, 0) = brdtollfree
+        brand(BRANDLOCAL, 0) = brdlocal
+        brand(BRANDDNLD, 0) = brddnld
     End Sub
     ''' <summary>
     ''' The parameter named brand hides the module array, so the array must be qualified as
