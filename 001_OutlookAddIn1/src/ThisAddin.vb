@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Interop.Outlook
 Imports Microsoft.Office.Tools.Outlook
 Imports OLConfCall
 
