@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The settings kept between runs, one value each under HKEY_CURRENT_USER\Software\OLConfCall. A
-''' value never stored reads as String.Empty, False, or 2 for LocalDialInType (no local dial-in).
+''' value never stored reads as String.Empty, False, or LocalPhoneType.None for LocalDialInType.
 ''' </summary>
 Public Class RegistrySettings
     Friend Const KeyName As String = "HKEY_CURRENT_USER\Software\OLConfCall"
@@ -183,7 +183,7 @@ Public Class RegistrySettings
     Public Shared Property LocalDialInType As Integer
         Get
             Dim text As String = GetText("LocalDialInType")
-            Return If(text = String.Empty, 2, CInt(text))
+            Return If(text = String.Empty, AccountDetails.LocalPhoneType.None, CInt(text))
         End Get
         Set(ByVal value As Integer)
             SetText("LocalDialInType", value)
